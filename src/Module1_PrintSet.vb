@@ -1,0 +1,59 @@
+Module Module1_PrintSet
+    Structure RECT
+        Dim Left As Integer
+        Dim Top As Integer
+        Dim Right As Integer
+        Dim Bottom As Integer
+    End Structure
+    Public Const GWL_HINSTANCE = (-6)
+    Public Const SWP_NOSIZE = &H1
+    Public Const SWP_NOZORDER = &H4
+    Public Const SWP_NOACTIVATE = &H10
+    Public Const HCBT_ACTIVATE = 5
+    Public Const WH_CBT = 5
+    Public hHook As Integer
+    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    Public Declare Function UnhookWindowsHookEx Lib "user32" (ByVal hHook As Integer) As Integer
+    Public Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer) As Integer
+    Public Declare Function GetCurrentThreadId Lib "kernel32" () As Integer
+    Public Declare Function SetWindowsHookEx Lib "user32" Alias "SetWindowsHookExA" (ByVal idHook As Integer, ByVal lpfn As WinProc1, ByVal hmod As Integer, ByVal dwThreadId As Integer) As Integer
+    Public Declare Function SetWindowPos Lib "user32" (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
+    Public Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
+
+    Public Delegate Function WinProc1(ByVal lMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+
+    ''' <summary>
+    ''' CBT hook callback. On the first window activation after the hook is set, it centres that
+    ''' window (the message box) over Form1 and removes the hook, so later activations are left
+    ''' alone.
+    ''' </summary>
+    Public Function WinProc2(ByVal lMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+        Dim R, R1 As RECT
+        Dim x, y, r2 As Integer
+        Dim a As String = Nothing
+        r2 = FindWindow(a, Form1.Text)
+        If lMsg = HCBT_ACTIVATE Then
+            GetWindowRect(Form1.Handle, R)
+            GetWindowRect(wParam, R1)
+            ' The box is centred on Form1. For example, if Form1 spans 100 to 900 and the box is
+            ' 300 wide, x = 100 + 400 - 150 = 350.
+            x = R.Left + (R.Right - R.Left) / 2 - (R1.Right - R1.Left) / 2
+            y = R.Top + (R.Bottom - R.Top) / 2 - (R1.Bottom - R1.Top) / 2
+            ' The box is only moved; its size, Z order and activation state stay as they are.
+            SetWindowPos(wParam, 0, x, y, 0, 0, SWP_NOACTIVATE Or SWP_NOZORDER Or SWP_NOSIZE)
+            UnhookWindowsHookEx(hHook)
+        End If
+        ' Returning zero lets the activation go ahead.
+        Return 0
+    End Function
+
+    Public Function MsgboxCH(ByVal A As String, ByVal B As Integer) As Integer
+        Dim appInst, thread As Integer
+        appInst = GetWindowLong(Form1.Handle, GWL_HINSTANCE)
+        thread = GetCurrentThreadId()
+        ' The hook covers this thread only and is set before MsgBox, so it sees the message box
+        ' being activated. hHook is kept so the callback can remove the hook.
+        hHook = SetWindowsHookEx(WH_CBT, AddressOf WinProc2, appInst, thread)
+        MsgboxCH = MsgBox(A, B)
+    End Function
+End Module
