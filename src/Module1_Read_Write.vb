@@ -47,7 +47,7 @@ Module Module1_Read_Write
                     Else
                         For y As Integer = 0 To Com1Max - 1
                             Form1.ComboBox1.SelectedIndex = y
-                            If RXFQMin < ("&H2" & RXFQStr) / 100000 < RXFQMax Then
+                            If RXFQMin < mytemp And mytemp < RXFQMax Then
                                 Exit For
                             End If
                         Next
