@@ -12,6 +12,7 @@ Module Module1_PrintSet
     Public Const HCBT_ACTIVATE = 5
     Public Const WH_CBT = 5
     Public hHook As Integer
+    Private ReadOnly HookProc As WinProc1 = AddressOf WinProc2
     Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
     Public Declare Function UnhookWindowsHookEx Lib "user32" (ByVal hHook As Integer) As Integer
     Public Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer) As Integer
@@ -52,8 +53,9 @@ Module Module1_PrintSet
         appInst = GetWindowLong(Form1.Handle, GWL_HINSTANCE)
         thread = GetCurrentThreadId()
         ' The hook covers this thread only and is set before MsgBox, so it sees the message box
-        ' being activated. hHook is kept so the callback can remove the hook.
-        hHook = SetWindowsHookEx(WH_CBT, AddressOf WinProc2, appInst, thread)
+        ' being activated. hHook is kept so the callback can remove the hook, and HookProc so the
+        ' delegate that native code calls is not collected.
+        hHook = SetWindowsHookEx(WH_CBT, HookProc, appInst, thread)
         MsgboxCH = MsgBox(A, B)
     End Function
 End Module
