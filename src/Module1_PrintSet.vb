@@ -13,7 +13,6 @@ Module Module1_PrintSet
     Public Const WH_CBT = 5
     Public hHook As Integer
     Private ReadOnly HookProc As CBTProc = AddressOf CentreMsgBoxProc
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
     Public Declare Function UnhookWindowsHookEx Lib "user32" (ByVal hHook As Integer) As Integer
     Public Declare Function GetWindowLong Lib "user32" Alias "GetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer) As Integer
     Public Declare Function GetCurrentThreadId Lib "kernel32" () As Integer
@@ -30,9 +29,7 @@ Module Module1_PrintSet
     ''' </summary>
     Public Function CentreMsgBoxProc(ByVal lMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
         Dim formRect, boxRect As RECT
-        Dim x, y, r2 As Integer
-        Dim a As String = Nothing
-        r2 = FindWindow(a, Form1.Text)
+        Dim x, y As Integer
         If lMsg = HCBT_ACTIVATE Then
             GetWindowRect(Form1.Handle, formRect)
             GetWindowRect(wParam, boxRect)

@@ -25,7 +25,6 @@ int UnhookWindowsHookEx(int hHook)
     return 1;
 }
 
-int FindWindowA(const char *lpClassName, const char *lpWindowName) { return 0; }
 int GetWindowLongA(int hwnd, int nIndex) { return 0; }
 int GetWindowRect(int hwnd, void *lpRect) { return 0; }
 int SetWindowPos(int hwnd, int after, int x, int y, int cx, int cy, int flags) { return 0; }
