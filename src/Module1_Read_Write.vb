@@ -36,18 +36,18 @@ Module Module1_Read_Write
                 If RXFQStr = "FFFFFF" Or RXFQStr = "000000" Then
                     Form1.DGV.Item(1, i).Value = Nothing
                 Else
-                    Dim mytemp As Single
+                    Dim RXFQMHz As Single
                     ' The leading 2 supplies the top hex digit. For example, bytes 6, 5, 4 = 12 34
                     ' 56 give &H2123456 = 34747478, shown as 347.47478.
-                    mytemp = ("&H2" & RXFQStr) / 100000
+                    RXFQMHz = ("&H2" & RXFQStr) / 100000
                     ' If the value is outside the current limits, ComboBox1 is stepped through up
                     ' to Com1Max entries, stopping early when the check passes. The last index
                     ' tried stays selected.
-                    If RXFQMin < mytemp And mytemp < RXFQMax Then
+                    If RXFQMin < RXFQMHz And RXFQMHz < RXFQMax Then
                     Else
                         For y As Integer = 0 To Com1Max - 1
                             Form1.ComboBox1.SelectedIndex = y
-                            If RXFQMin < mytemp And mytemp < RXFQMax Then
+                            If RXFQMin < RXFQMHz And RXFQMHz < RXFQMax Then
                                 Exit For
                             End If
                         Next
@@ -177,7 +177,7 @@ ReadTo_Next:
             ' Forminit is true only while ComboBox3 and ComboBox5 are being set.
             Adim.Forminit = True
 
-            Dim bykd1 As Byte = ReadData(27, 6) And 15
+            Dim bykd1 As Byte = ReadData(27, Adim.KD2) And 15
 
             ' Byte KD2 holds two settings: the low nibble goes to ComboBox3 and the high nibble to
             ' ComboBox5, so 0x35 gives 5 and 3.
